@@ -289,4 +289,12 @@ Public Class frmMain
     Private Sub CloseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseToolStripMenuItem.Click
         Close()
     End Sub
+
+    ''' <summary>
+    ''' Mono's NotifyIcon does not join the components container it is given, so the form disposes it
+    ''' itself; left to its finalizer, it hangs the program's exit.
+    ''' </summary>
+    Private Sub frmMain_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        NotifyIcon1.Dispose()
+    End Sub
 End Class
