@@ -11,6 +11,8 @@ Public Module VideoSite
 
     Public Sub Main(ByVal args As String())
         Dim listener As New HttpListener()
+        ' Mono's HttpListener matches a proxied request's host only against a wildcard prefix, which
+        ' listens on every address of the machine.
         listener.Prefixes.Add("http://*:" & args(0) & "/")
         listener.Start()
         Console.WriteLine("Serving {0} on http://127.0.0.1:{1}/", args(1), args(0))
