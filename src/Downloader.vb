@@ -4,14 +4,12 @@
 ''' </summary>
 Public Class Downloader
     Private WithEvents Client As New Net.WebClient
-    Private ID As String
     Private Ended As Boolean
 
     ''' <summary>
     ''' Starts downloading Link to FileName in the background; the row is named after the video ID.
     ''' </summary>
     Public Sub Download(ByVal Link As String, ByVal FileName As String, ByVal ID As String)
-        Me.ID = ID
         Me.Name = ID
         lblFileName.Text = FileName.Substring(FileName.LastIndexOf("\") + 1)
         Client.DownloadFileAsync(New Uri(Link), FileName)
@@ -32,7 +30,7 @@ Public Class Downloader
         End If
         PBar1.Invalidate()
         btnCancel.Image = My.Resources.Close
-        Me.Name = ID & "Remove!"
+        Me.Name &= "Remove!"
         Ended = True
     End Sub
 
