@@ -81,12 +81,21 @@ Public Class pBar
         e.Graphics.Clear(BackColor)
         ' Fill width is the Value/MaxValue share of the control width. For example, 30 of 100 on a
         ' 200 px bar gives 60 px. An angle of 270 runs the gradient vertically.
-        e.Graphics.FillRectangle(New LinearGradientBrush(New Rectangle(0, 0, Width, Height), Color1, Color2, 270, True), 1, 1, CInt(_Value / _MaxValue * Width), Height - 2)
-        e.Graphics.DrawRectangle(New Pen(New SolidBrush(_ColorBorder)), 0, 0, Width - 1, Height - 1)
+        ' A gradient needs an area, so a bar collapsed to no width or height gets no fill.
+        If Width > 0 AndAlso Height > 0 Then
+            Using fill As New LinearGradientBrush(New Rectangle(0, 0, Width, Height), Color1, Color2, 270, True)
+                e.Graphics.FillRectangle(fill, 1, 1, CInt(_Value / _MaxValue * Width), Height - 2)
+            End Using
+        End If
+        Using border As New Pen(_ColorBorder)
+            e.Graphics.DrawRectangle(border, 0, 0, Width - 1, Height - 1)
+        End Using
 
         Dim stringSize = e.Graphics.MeasureString(Text, Font)
         ' Centres the text. For example, 50 px wide text on a 200 px bar starts at 75.
-        e.Graphics.DrawString(Text, Font, New SolidBrush(ForeColor), Width \ 2 - stringSize.Width \ 2, Height \ 2 - stringSize.Height \ 2)
+        Using textBrush As New SolidBrush(ForeColor)
+            e.Graphics.DrawString(Text, Font, textBrush, Width \ 2 - stringSize.Width \ 2, Height \ 2 - stringSize.Height \ 2)
+        End Using
 
         MyBase.OnPaint(e)
     End Sub

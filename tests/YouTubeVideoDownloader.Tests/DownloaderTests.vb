@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Drawing
 
 Public Class DownloaderTests
 
@@ -83,5 +84,13 @@ Public Class DownloaderTests
         Assert.Equal(New Control() {running}, form.Stack.Controls.Cast(Of Control)())
         Assert.True(Ended(running))
         form.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub CollapsedRowStillPaintsItsBar()
+        Using row As New Downloader With {.Width = 0}, canvas As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(canvas)
+            Assert.Equal(0, row.PBar1.Width)
+            Raise(row.PBar1, "OnPaint", New PaintEventArgs(g, Rectangle.Empty))
+        End Using
     End Sub
 End Class
