@@ -275,10 +275,9 @@ Public Class frmMain
 
 
     ''' <summary>
-    ''' Runs on a single click, not a double click; only the left button toggles, so a right click
-    ''' just opens the tray menu.
+    ''' Only the left button toggles, so a right click just opens the tray menu.
     ''' </summary>
-    Private Sub NotifyIcon1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseClick
+    Private Sub NotifyIcon1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseClick
         If e.Button = MouseButtons.Left Then ShowHide()
     End Sub
 
