@@ -7,122 +7,122 @@ Public Class frmMain
     ''' The trailing backslash lets a file name be appended directly.
     ''' </summary>
     Dim DownloadDir As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments + "\YouTube Downloads\"
-    Public Function GetExtension(ByVal e As String) As String
+    Public Function GetExtension(ByVal link As String) As String
         ' The tests are substring matches on the whole link, so the first listed tag found
         ' anywhere in it decides the result; reordering the groups can change it.
-        If e.Contains("itag=34") OrElse (e.Contains("itag=35") OrElse (e.Contains("itag=5") OrElse (e.Contains("itag=6") OrElse e.Contains("itag=120")))) Then
+        If link.Contains("itag=34") OrElse link.Contains("itag=35") OrElse link.Contains("itag=5") OrElse link.Contains("itag=6") OrElse link.Contains("itag=120") Then
             Return ".FLV"
         End If
-        If e.Contains("itag=18") OrElse (e.Contains("itag=22") OrElse (e.Contains("itag=37") OrElse (e.Contains("itag=38") OrElse (e.Contains("itag=82") OrElse (e.Contains("itag=83") OrElse (e.Contains("itag=84") OrElse e.Contains("itag=85"))))))) Then
+        If link.Contains("itag=18") OrElse link.Contains("itag=22") OrElse link.Contains("itag=37") OrElse link.Contains("itag=38") OrElse link.Contains("itag=82") OrElse link.Contains("itag=83") OrElse link.Contains("itag=84") OrElse link.Contains("itag=85") Then
             Return ".MP4"
         End If
-        If e.Contains("itag=13") OrElse (e.Contains("itag=17") OrElse e.Contains("itag=36")) Then
+        If link.Contains("itag=13") OrElse link.Contains("itag=17") OrElse link.Contains("itag=36") Then
             Return ".3GP"
         End If
-        If e.Contains("itag=43") OrElse (e.Contains("itag=44") OrElse (e.Contains("itag=45") OrElse (e.Contains("itag=46") OrElse (e.Contains("itag=100") OrElse (e.Contains("itag=101") OrElse e.Contains("itag=102")))))) Then
+        If link.Contains("itag=43") OrElse link.Contains("itag=44") OrElse link.Contains("itag=45") OrElse link.Contains("itag=46") OrElse link.Contains("itag=100") OrElse link.Contains("itag=101") OrElse link.Contains("itag=102") Then
             Return ".WebM"
         End If
         Return ".Unknown"
     End Function
 
-    Public Function GetInfo(ByVal e As String) As String
+    Public Function GetInfo(ByVal link As String) As String
         ' Same substring matching as GetExtension: the first tag found in the link wins, so the
         ' order of these tests sets the description.
-        If e.Contains("itag=13") Then
+        If link.Contains("itag=13") Then
             Return "3GP MPEG-4 Visual 0.5 AAC"
         End If
 
-        If e.Contains("itag=17") Then
+        If link.Contains("itag=17") Then
             Return "3GP 144p MPEG-4 Visual Simple 0.05 AAC 24k"
         End If
 
-        If e.Contains("itag=36") Then
+        If link.Contains("itag=36") Then
             Return "3GP 240p MPEG-4 Visual Simple 0.17 AAC 38k"
         End If
 
-        If e.Contains("itag=5") Then
+        If link.Contains("itag=5") Then
 
             Return "FLV 240p Sorenson H.263 0.25 MP3 64k"
 
         End If
 
-        If e.Contains("itag=6") Then
+        If link.Contains("itag=6") Then
 
             Return "FLV 270p Sorenson H.263 0.8 MP3 64k"
         End If
 
-        If e.Contains("itag=34") Then
+        If link.Contains("itag=34") Then
             Return "FLV 360p H.264 Main 0.5 AAC 128k"
         End If
 
-        If e.Contains("itag=35") Then
+        If link.Contains("itag=35") Then
             Return "FLV 480p H.264 Main 0.8-1 AAC 128k"
         End If
-        If e.Contains("itag=120") Then
+        If link.Contains("itag=120") Then
 
             Return "FLV 720p AVC Main@L3.1 2 AAC 128k"
 
         End If
 
-        If e.Contains("itag=18") Then
+        If link.Contains("itag=18") Then
 
             Return "MP4 360p H.264 Baseline 0.5 AAC 96k"
 
         End If
 
-        If e.Contains("itag=22") Then
+        If link.Contains("itag=22") Then
             Return "MP4 720p H.264 High 2-2.9 AAC 192k"
         End If
 
-        If e.Contains("itag=37") Then
+        If link.Contains("itag=37") Then
 
             Return "MP4 1080p H.264 High 3–4.3 AAC 192k"
         End If
-        If e.Contains("itag=38") Then
+        If link.Contains("itag=38") Then
             Return "MP4 3072p H.264 High 3.5-5 AAC 192k"
         End If
 
-        If e.Contains("itag=82") Then
+        If link.Contains("itag=82") Then
 
             Return "MP4 360p H.264 3D 0.5 AAC 96k"
         End If
-        If e.Contains("itag=83") Then
+        If link.Contains("itag=83") Then
 
             Return "MP4 240p H.264 3D 0.5 AAC 96k"
         End If
-        If e.Contains("itag=84") Then
+        If link.Contains("itag=84") Then
 
             Return "MP4 720p H.264 3D 2-2.9 AAC 152k"
         End If
-        If e.Contains("itag=85") Then
+        If link.Contains("itag=85") Then
 
             Return "MP4 520p H.264 3D 2-2.9 AAC 152k"
         End If
-        If e.Contains("itag=43") Then
+        If link.Contains("itag=43") Then
 
             Return "WebM 360p VP8 0.5 Vorbis 128k"
         End If
-        If e.Contains("itag=44") Then
+        If link.Contains("itag=44") Then
 
             Return "WebM 480p VP8 1 Vorbis 128k"
         End If
-        If e.Contains("itag=45") Then
+        If link.Contains("itag=45") Then
 
             Return "WebM 720p VP8 2 Vorbis 192k"
         End If
-        If e.Contains("itag=46") Then
+        If link.Contains("itag=46") Then
 
             Return "WebM 1080p VP8 Vorbis 192k"
         End If
-        If e.Contains("itag=100") Then
+        If link.Contains("itag=100") Then
 
             Return "WebM 360p VP8 3D Vorbis 128k"
         End If
-        If e.Contains("itag=101") Then
+        If link.Contains("itag=101") Then
 
             Return "WebM 360p VP8 3D Vorbis 192k"
         End If
-        If e.Contains("itag=102") Then
+        If link.Contains("itag=102") Then
 
             Return "WebM 720p VP8 3D Vorbis 192k"
         End If
