@@ -139,14 +139,13 @@ Public Class frmMain
         Try
 
             videoInfo.Items.Clear()
-            Dim videoName As String = HttpUtility.ParseQueryString(New Uri(Url).Query)("v")
-            If String.IsNullOrEmpty(videoName) AndAlso Url.Contains("youtu.be/") Then
-                videoName = New Uri(Url).AbsolutePath.Trim("/"c)
+            Dim videoID As String = HttpUtility.ParseQueryString(New Uri(Url).Query)("v")
+            If String.IsNullOrEmpty(videoID) AndAlso Url.Contains("youtu.be/") Then
+                videoID = New Uri(Url).AbsolutePath.Trim("/"c)
             End If
-            Dim video As NameValueCollection = HttpUtility.ParseQueryString(New Net. _
-            WebClient().DownloadString(String.Format _
-            ("http://www.youtube.com/get_video_info?&video_id={0}&el=detailpage&ps=default&eurl=&gl=US&hl=en", _
-            videoName)))
+            Dim video As NameValueCollection = HttpUtility.ParseQueryString(New Net.WebClient().DownloadString(String.Format( _
+                "http://www.youtube.com/get_video_info?&video_id={0}&el=detailpage&ps=default&eurl=&gl=US&hl=en", _
+                videoID)))
             Dim map As String = video("url_encoded_fmt_stream_map")
 
             ' In VB a missing key (Nothing) also equals String.Empty, so either case leaves the
@@ -163,32 +162,31 @@ Public Class frmMain
                                 If Not String.IsNullOrEmpty(format.Trim()) Then
 
                                     Dim innerContent As NameValueCollection = HttpUtility.ParseQueryString(format)
-                                    Dim url_ As String = innerContent("url")
+                                    Dim formatUrl As String = innerContent("url")
                                     ' The signature is appended before decoding, so it ends up in
                                     ' the same decoded link as the rest.
-                                    url_ += String.Format("&fallback_host={0}&signature={1}", _
+                                    formatUrl += String.Format("&fallback_host={0}&signature={1}", _
                                     innerContent("fallback_host"), innerContent("sig"))
 
-                                    Dim _Title As String = video("title")
+                                    Dim title As String = video("title")
                                     ' Strips characters Windows forbids in file names; slashes
                                     ' become hyphens, so the title cannot add folders below
                                     ' DownloadDir.
-                                    _Title = Regex.Replace(_Title, "[:\*\?""\<\>\|]", String.Empty)
-                                    _Title = _Title.Replace("\", "-").Replace("/", "-").Trim()
+                                    title = Regex.Replace(title, "[:\*\?""\<\>\|]", String.Empty)
+                                    title = title.Replace("\", "-").Replace("/", "-").Trim()
 
                                     ' A title that is empty after cleaning falls back to the video
                                     ' ID.
-                                    If String.IsNullOrEmpty(_Title) Then _Title = videoName
+                                    If String.IsNullOrEmpty(title) Then title = videoID
 
-                                    Dim link As String
-                                    link = HttpUtility.UrlDecode(url_)
+                                    Dim link As String = HttpUtility.UrlDecode(formatUrl)
 
                                     ' The sub-item order (info, link, file name, ID) must match
                                     ' the indexes read in btnDownloadSelected_Click.
                                     Dim Info As New ListViewItem(GetInfo(link))
                                     Info.SubItems.Add(link)
-                                    Info.SubItems.Add(_Title & GetExtension(link))
-                                    Info.SubItems.Add(videoName)
+                                    Info.SubItems.Add(title & GetExtension(link))
+                                    Info.SubItems.Add(videoID)
                                     videoInfo.Items.Add(Info)
                                 End If
                             End Sub)
