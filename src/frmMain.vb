@@ -208,15 +208,15 @@ Public Class frmMain
     Private Sub btnDownloadSelected_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownloadSelected.Click
         ' MultiSelect is off, so at most one row can be selected.
         If videoInfo.SelectedItems.Count = 1 Then
-            Dim LinkName As String = videoInfo.SelectedItems(0).SubItems(1).Text
-            Dim LinkTitle As String = videoInfo.SelectedItems(0).SubItems(2).Text
-            Dim LinkID As String = videoInfo.SelectedItems(0).SubItems(3).Text
+            Dim Link As String = videoInfo.SelectedItems(0).SubItems(1).Text
+            Dim FileName As String = videoInfo.SelectedItems(0).SubItems(2).Text
+            Dim VideoID As String = videoInfo.SelectedItems(0).SubItems(3).Text
             Dim Download As New Downloader
 
             Download.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
             Download.Width = Stack.Width - 30
 
-            Download.Download(LinkName, DownloadDir + LinkTitle, LinkID)
+            Download.Download(Link, DownloadDir + FileName, VideoID)
             Stack.Controls.Add(Download)
 
         End If
@@ -233,14 +233,14 @@ Public Class frmMain
 
     Private Sub btnClear_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles btnClear.LinkClicked
         Dim i As Integer
-        Dim i2 As Control
+        Dim row As Control
         ' Walks backwards because each removal shifts the later indexes; only controls whose Name
         ' contains "Remove!" are removed.
         For i = Stack.Controls.Count - 1 To 0 Step -1
-            i2 = Stack.Controls(i)
-            If i2.Name.Contains("Remove!") Then
-                Stack.Controls.Remove(i2)
-                i2.Dispose()
+            row = Stack.Controls(i)
+            If row.Name.Contains("Remove!") Then
+                Stack.Controls.Remove(row)
+                row.Dispose()
             End If
         Next
     End Sub
